@@ -1,4 +1,4 @@
-Imports CalroZo.Declarations
+Imports PRIVILIXApp.Declarations
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraEditors.Controls
 Public Class Unikey
@@ -339,10 +339,12 @@ Public Class Unikey
         ' text.
         If m_bln_CheckEnCours Then Exit Sub
 
+        ' The typed sum is read once: each tick below rewrites the text through the ItemCheck handler.
+        Dim str_Somme As String = txt_Resultat_SommeModule.Text
         For Each o_Item As CheckedListBoxItem In chk_lst_Modules.Items
             ' An item is checked when every bit of its value is set in the typed sum. For example,
             ' 2051 = 2048 + 2 + 1 checks Planning, Estimatif and Multidoc.
-            If (txt_Resultat_SommeModule.Text And o_Item.Value) = o_Item.Value Then
+            If (str_Somme And o_Item.Value) = o_Item.Value Then
                 o_Item.CheckState = CheckState.Checked
             Else
                 o_Item.CheckState = CheckState.Unchecked
