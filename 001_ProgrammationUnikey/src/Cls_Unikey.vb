@@ -581,6 +581,7 @@ Public Class cls_Unikey
                         If Not Ecrire_Module(0, int_Somme_Module) Then
                             Return False
                         End If
+                        m_int_Somme_Module = int_Somme_Module
                         ' The status string is reseeded after every successful module write.
                         If Not Ecrire_Memoire(0) Then
                             Return False
