@@ -30,13 +30,74 @@ Namespace XtraEditors
         Public ReadOnly Property Appearance As New AppearanceObject
     End Class
 
+    ''' <summary>Boîte de message modale : texte, titre, icône et boutons demandés.</summary>
     Public NotInheritable Class XtraMessageBox
         Public Shared Function Show(ByVal text As String) As DialogResult
-            Return MessageBox.Show(text)
+            Return Show(text, "", MessageBoxButtons.OK, MessageBoxIcon.None)
         End Function
 
         Public Shared Function Show(ByVal text As String, ByVal caption As String, ByVal buttons As MessageBoxButtons, ByVal icon As MessageBoxIcon) As DialogResult
-            Return MessageBox.Show(text, caption, buttons, icon)
+            Using frm_Message As New XtraForm With {.Text = caption, .FormBorderStyle = FormBorderStyle.FixedDialog,
+                                                    .StartPosition = FormStartPosition.CenterScreen, .MinimizeBox = False,
+                                                    .MaximizeBox = False, .ShowInTaskbar = False, .AutoSize = True,
+                                                    .AutoSizeMode = AutoSizeMode.GrowAndShrink, .Padding = New Padding(10)}
+                Dim pnl_Boutons As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .AutoSize = True, .FlowDirection = FlowDirection.RightToLeft}
+                Dim tbl_Resultats As DialogResult() = ResultatsDesBoutons(buttons)
+                For i As Integer = tbl_Resultats.Length - 1 To 0 Step -1
+                    Dim btn_Bouton As New Button With {.DialogResult = tbl_Resultats(i), .Text = LibelleBouton(tbl_Resultats(i))}
+                    pnl_Boutons.Controls.Add(btn_Bouton)
+                    If i = 0 Then frm_Message.AcceptButton = btn_Bouton
+                    If tbl_Resultats(i) = DialogResult.Cancel OrElse tbl_Resultats.Length = 1 Then frm_Message.CancelButton = btn_Bouton
+                Next
+                frm_Message.Controls.Add(New LabelControl With {.Name = "lbl_Message", .Text = text, .Dock = DockStyle.Fill,
+                                                                .MaximumSize = New Size(450, 0), .Padding = New Padding(8)})
+                frm_Message.Controls.Add(pnl_Boutons)
+                Dim o_Icone As Icon = IconeDuMessage(icon)
+                If o_Icone IsNot Nothing Then
+                    frm_Message.Controls.Add(New PictureBox With {.Image = o_Icone.ToBitmap(), .Dock = DockStyle.Left, .Width = 40,
+                                                                  .SizeMode = PictureBoxSizeMode.CenterImage})
+                End If
+                Return frm_Message.ShowDialog()
+            End Using
+        End Function
+
+        Private Shared Function ResultatsDesBoutons(ByVal buttons As MessageBoxButtons) As DialogResult()
+            Select Case buttons
+                Case MessageBoxButtons.OKCancel
+                    Return {DialogResult.OK, DialogResult.Cancel}
+                Case MessageBoxButtons.YesNo
+                    Return {DialogResult.Yes, DialogResult.No}
+                Case MessageBoxButtons.YesNoCancel
+                    Return {DialogResult.Yes, DialogResult.No, DialogResult.Cancel}
+                Case MessageBoxButtons.RetryCancel
+                    Return {DialogResult.Retry, DialogResult.Cancel}
+                Case MessageBoxButtons.AbortRetryIgnore
+                    Return {DialogResult.Abort, DialogResult.Retry, DialogResult.Ignore}
+                Case Else
+                    Return {DialogResult.OK}
+            End Select
+        End Function
+
+        Private Shared Function LibelleBouton(ByVal o_Resultat As DialogResult) As String
+            Select Case o_Resultat
+                Case DialogResult.Cancel : Return "Annuler"
+                Case DialogResult.Yes : Return "Oui"
+                Case DialogResult.No : Return "Non"
+                Case DialogResult.Retry : Return "Réessayer"
+                Case DialogResult.Abort : Return "Abandonner"
+                Case DialogResult.Ignore : Return "Ignorer"
+                Case Else : Return "OK"
+            End Select
+        End Function
+
+        Private Shared Function IconeDuMessage(ByVal icon As MessageBoxIcon) As Icon
+            Select Case icon
+                Case MessageBoxIcon.Error : Return SystemIcons.Error
+                Case MessageBoxIcon.Warning : Return SystemIcons.Warning
+                Case MessageBoxIcon.Question : Return SystemIcons.Question
+                Case MessageBoxIcon.Information : Return SystemIcons.Information
+                Case Else : Return Nothing
+            End Select
         End Function
     End Class
 
