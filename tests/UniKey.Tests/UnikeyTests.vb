@@ -156,4 +156,34 @@ Public Class UnikeyTests
         Assert.False(Ctl(Of Control)("pan_NumSerie").Visible)
     End Sub
 
+    ' ValiderLicence suit chaque lecture : chargement, Refresh, écriture, même sans clé ou pour un type sans cas
+    <Fact>
+    Public Sub ValiderLicence_ApresChaqueLecture()
+        Dim int_Nb As Integer
+        AddHandler m_Unikey.ValiderLicence, Sub() int_Nb += 1
+        Outils.Brancher(CLE_TIME, PWD_MULTIDOC, 1)
+        m_Unikey.Charger()
+        Assert.Equal(1, int_Nb)
+        Assert.Equal("CLE UNIKEY TIME - NON PREVU", Ctl(Of LabelControl)("lbl_TypeCle").Text)
+        Assert.False(Ctl(Of Control)("gp_Modules").Visible)
+
+        Outils.Brancher(CLE_MONOPOSTE, PWD_MULTIDOC, 1, "0 1")
+        Cliquer("btn_Refresh")
+        Cliquer("btn_EcrireCle")
+        Environment.SetEnvironmentVariable("UNIKEY_FILE", Nothing)
+        Cliquer("btn_Refresh")
+        Assert.Equal(4, int_Nb)
+    End Sub
+
+    ' Les propriétés publiques du contrôle : valeurs nulles avant la lecture, puis celles de la clé
+    <Fact>
+    Public Sub ProprietesPubliques()
+        Assert.Equal({"False", "0", "0", "0"}, {CStr(m_Unikey.Init), m_Unikey.Num_Serie, CStr(m_Unikey.Somme_Module), CStr(m_Unikey.Nb_User_Max)})
+
+        Outils.Brancher(CLE_RESEAU, PWD_MULTIDOC, 1, "0 12, 1 1, 7 1", 31415926)
+        m_Unikey.Charger()
+        Assert.Equal({"True", "31415926", "9", "12", "Reseau"},
+                     {CStr(m_Unikey.Init), m_Unikey.Num_Serie, CStr(m_Unikey.Somme_Module), CStr(m_Unikey.Nb_User_Max), m_Unikey.TypeCle.ToString()})
+    End Sub
+
 End Class
