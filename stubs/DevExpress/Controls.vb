@@ -16,8 +16,6 @@ Namespace XtraEditors.Controls
 
     Public Enum CameraMenuItemVisibility
         Auto
-        Always
-        Never
     End Enum
 
     Public Enum TextEditStyles
@@ -98,7 +96,7 @@ Namespace XtraEditors.Controls
         Public Property ToolTip As String = ""
     End Class
 
-    ''' <summary>Collection qui signale chaque ajout ou retrait au contrôle qui la montre.</summary>
+    ''' <summary>Collection qui signale chaque ajout et sa remise à zéro au contrôle qui la montre.</summary>
     Public Class CollectionSignalee(Of T)
         Inherits System.Collections.ObjectModel.Collection(Of T)
         Friend Event Changed As EventHandler
@@ -111,11 +109,6 @@ Namespace XtraEditors.Controls
 
         Protected Overrides Sub InsertItem(ByVal index As Integer, ByVal item As T)
             MyBase.InsertItem(index, item)
-            RaiseEvent Changed(Me, EventArgs.Empty)
-        End Sub
-
-        Protected Overrides Sub RemoveItem(ByVal index As Integer)
-            MyBase.RemoveItem(index)
             RaiseEvent Changed(Me, EventArgs.Empty)
         End Sub
 
@@ -152,14 +145,6 @@ Namespace XtraEditors.Controls
     ''' <summary>Levé après le changement d'état d'un élément.</summary>
     Public Class ItemCheckEventArgs
         Inherits EventArgs
-
-        Public Sub New(ByVal index As Integer, ByVal state As CheckState)
-            Me.Index = index
-            Me.State = state
-        End Sub
-
-        Public ReadOnly Property Index As Integer
-        Public ReadOnly Property State As CheckState
     End Class
 
     Public Delegate Sub ItemCheckEventHandler(ByVal sender As Object, ByVal e As ItemCheckEventArgs)

@@ -332,14 +332,14 @@ Namespace XtraEditors
             m_bln_Synchro = True
             m_Liste.SetItemCheckState(int_Index, o_Item.CheckState)
             m_bln_Synchro = False
-            RaiseEvent ItemCheck(Me, New ItemCheckEventArgs(int_Index, o_Item.CheckState))
+            RaiseEvent ItemCheck(Me, New ItemCheckEventArgs())
         End Sub
 
         ' Etat changé par un clic : l'élément prend son nouvel état avant que l'événement soit levé
         Private Sub Liste_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs)
             If m_bln_Synchro Then Return
             Items(e.Index).DefinirEtat(e.NewValue)
-            RaiseEvent ItemCheck(Me, New ItemCheckEventArgs(e.Index, e.NewValue))
+            RaiseEvent ItemCheck(Me, New ItemCheckEventArgs())
         End Sub
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit

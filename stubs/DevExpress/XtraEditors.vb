@@ -12,7 +12,6 @@ Namespace XtraEditors
     End Enum
 
     Public Enum ImageLocation
-        [Default]
         MiddleCenter
     End Enum
 
