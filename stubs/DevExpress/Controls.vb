@@ -9,6 +9,13 @@ Namespace XtraEditors.Controls
         Simple
     End Enum
 
+    Friend Module Bordures
+        ' Bordure WinForms d'un style de bordure : aucune pour NoBorder, simple sinon
+        Friend Function BordureWinForms(ByVal o_Style As BorderStyles) As System.Windows.Forms.BorderStyle
+            Return If(o_Style = BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.FixedSingle)
+        End Function
+    End Module
+
     Public Enum ButtonPredefines
         Glyph
         Combo

@@ -229,7 +229,7 @@ Namespace XtraEditors
 
         Private Sub AppliquerProprietes()
             Properties.Appearance.Appliquer(Me)
-            BorderStyle = If(Properties.BorderStyle = BorderStyles.NoBorder, BorderStyle.None, BorderStyle.FixedSingle)
+            BorderStyle = BordureWinForms(Properties.BorderStyle)
             For Each rb_Ancien In m_Radios
                 Controls.Remove(rb_Ancien)
                 rb_Ancien.Dispose()
@@ -311,7 +311,7 @@ Namespace XtraEditors
             End Get
             Set(ByVal value As BorderStyles)
                 m_BorderStyle = value
-                m_Liste.BorderStyle = If(value = BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.FixedSingle)
+                m_Liste.BorderStyle = BordureWinForms(value)
             End Set
         End Property
 

@@ -171,7 +171,7 @@ Namespace XtraEditors
             End Get
             Set(ByVal value As BorderStyles)
                 m_BorderStyle = value
-                MyBase.BorderStyle = If(value = BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.FixedSingle)
+                MyBase.BorderStyle = BordureWinForms(value)
             End Set
         End Property
 
@@ -242,7 +242,7 @@ Namespace XtraEditors
             SizeMode = PictureBoxSizeMode.CenterImage
             AddHandler Properties.Changed, Sub(s, e)
                                                Properties.Appearance.Appliquer(Me)
-                                               BorderStyle = If(Properties.BorderStyle = BorderStyles.NoBorder, System.Windows.Forms.BorderStyle.None, System.Windows.Forms.BorderStyle.FixedSingle)
+                                               BorderStyle = BordureWinForms(Properties.BorderStyle)
                                            End Sub
         End Sub
 

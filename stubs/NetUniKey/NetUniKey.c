@@ -106,6 +106,20 @@ static uint32_t ouvrir(const uint16_t *h, Cle *c, int niveau)
     return SUCCESS;
 }
 
+/* Comme ouvrir, pour un module qui doit exister sur la clé */
+static uint32_t ouvrir_module(const uint16_t *h, Cle *c, int niveau, uint16_t module)
+{
+    uint32_t r = ouvrir(h, c, niveau);
+    return r ? r : module >= NB_MODULES ? ERROR_UNIKEY_MODULE : SUCCESS;
+}
+
+/* Comme ouvrir, pour une zone qui doit tenir dans la mémoire de la clé */
+static uint32_t ouvrir_memoire(const uint16_t *h, Cle *c, int niveau, uint16_t debut, uint16_t longueur)
+{
+    uint32_t r = ouvrir(h, c, niveau);
+    return r ? r : (uint32_t)debut + longueur > TAILLE_MEMOIRE ? ERROR_INVALID_ADDR_OR_SIZE : SUCCESS;
+}
+
 uint32_t UniKey_Find(uint16_t *h, uint32_t *p1, uint32_t *p2)
 {
     Cle c;
@@ -172,9 +186,8 @@ uint32_t UniKey_Write_UpdateTag(uint16_t *h, uint32_t *tag)
 uint32_t UniKey_Check_Module(uint16_t *h, uint16_t *module, uint16_t *value, uint16_t *decrease)
 {
     Cle c;
-    uint32_t r = ouvrir(h, &c, 1);
+    uint32_t r = ouvrir_module(h, &c, 1, *module);
     if (r) return r;
-    if (*module >= NB_MODULES) return ERROR_UNIKEY_MODULE;
     *value = c.valeur[*module] != 0;
     *decrease = c.decrease[*module];
     return SUCCESS;
@@ -183,9 +196,8 @@ uint32_t UniKey_Check_Module(uint16_t *h, uint16_t *module, uint16_t *value, uin
 uint32_t UniKey_Get_Module(uint16_t *h, uint16_t *module, uint16_t *value)
 {
     Cle c;
-    uint32_t r = ouvrir(h, &c, 1);
+    uint32_t r = ouvrir_module(h, &c, 1, *module);
     if (r) return r;
-    if (*module >= NB_MODULES) return ERROR_UNIKEY_MODULE;
     *value = c.valeur[*module];
     return SUCCESS;
 }
@@ -193,9 +205,8 @@ uint32_t UniKey_Get_Module(uint16_t *h, uint16_t *module, uint16_t *value)
 uint32_t UniKey_Set_Module(uint16_t *h, uint16_t *module, uint16_t *value, uint16_t *decrease)
 {
     Cle c;
-    uint32_t r = ouvrir(h, &c, 2);
+    uint32_t r = ouvrir_module(h, &c, 2, *module);
     if (r) return r;
-    if (*module >= NB_MODULES) return ERROR_UNIKEY_MODULE;
     c.valeur[*module] = *value;
     c.decrease[*module] = *decrease;
     ecrire_cle(&c);
@@ -205,9 +216,8 @@ uint32_t UniKey_Set_Module(uint16_t *h, uint16_t *module, uint16_t *value, uint1
 uint32_t UniKey_Read_Memory(uint16_t *h, uint16_t *start, uint16_t *length, uint8_t *buffer)
 {
     Cle c;
-    uint32_t r = ouvrir(h, &c, 1);
+    uint32_t r = ouvrir_memoire(h, &c, 1, *start, *length);
     if (r) return r;
-    if ((uint32_t)*start + *length > TAILLE_MEMOIRE) return ERROR_INVALID_ADDR_OR_SIZE;
     memcpy(buffer, c.memoire + *start, *length);
     return SUCCESS;
 }
@@ -215,9 +225,8 @@ uint32_t UniKey_Read_Memory(uint16_t *h, uint16_t *start, uint16_t *length, uint
 uint32_t UniKey_Write_Memory(uint16_t *h, uint16_t *start, uint16_t *length, uint8_t *buffer)
 {
     Cle c;
-    uint32_t r = ouvrir(h, &c, 2);
+    uint32_t r = ouvrir_memoire(h, &c, 2, *start, *length);
     if (r) return r;
-    if ((uint32_t)*start + *length > TAILLE_MEMOIRE) return ERROR_INVALID_ADDR_OR_SIZE;
     memcpy(c.memoire + *start, buffer, *length);
     ecrire_cle(&c);
     return SUCCESS;
