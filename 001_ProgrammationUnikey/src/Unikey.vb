@@ -6,7 +6,8 @@ Public Class Unikey
     Public Event ValiderLicence()
     Private m_o_UNIKEY As cls_Unikey
     ''' <summary>
-    ''' Rebuilt only by chk_lst_Modules_ItemCheck. This is the value btn_EcrireCle writes.
+    ''' Reset by each read of the key (Rafraichir_Unikey), then rebuilt by chk_lst_Modules_ItemCheck
+    ''' from the ticked modules. This is the value btn_EcrireCle writes.
     ''' </summary>
     Private m_int_Somme_Module As Integer
     Const MSG_TITLE As String = "Unikey"
@@ -99,6 +100,8 @@ Public Class Unikey
             Me.Cursor = Cursors.WaitCursor
             ' This stops the sum written below from being echoed back into the check boxes.
             m_bln_CheckEnCours = True
+            ' The list is rebuilt unticked, so only the modules ticked below count in the sum.
+            m_int_Somme_Module = 0
             gp_Infos.Visible = True
             gp_Modules.Visible = True
             ' Each refresh builds a new cls_Unikey, so the key is read again and the previous
@@ -238,6 +241,7 @@ Public Class Unikey
             '**
             '* Rafraichir le Reste
             '*
+            btn_EcrireCle.Enabled = EcritureUnikeySTD
             RaiseEvent ValiderLicence()
             m_bln_CheckEnCours = False
             Me.Cursor = Cursors.Default

@@ -105,16 +105,22 @@ Public Class UnikeyTests
         Assert.Equal({0, 0, 0, 0, 0, 0, 0, 0}, Enumerable.Range(0, 8).Select(Function(n) LireModule(str_Cle, n)))
         Assert.Equal("", Coches())
         Assert.Equal(0, m_Unikey.Nb_User_Max)
+        Assert.False(Ctl(Of SimpleButton)("btn_EcrireCle").Enabled)
     End Sub
 
-    ' Une clé monoposte s'initialise sans choix d'application et garde toute la somme en module 0
+    ' Une clé monoposte s'initialise sans choix d'application et garde toute la somme en module 0,
+    ' sans rien reprendre de la somme d'une clé lue avant elle
     <Fact>
     Public Sub Ecrire_UneCleMonoposte()
-        Dim str_Cle = Outils.Brancher(CLE_MONOPOSTE)
+        Outils.Brancher(CLE_RESEAU, PWD_MULTIDOC, 1, "0 5, 1 1")
         m_Unikey.Charger()
+        Dim str_Cle = Outils.Brancher(CLE_MONOPOSTE)
+        Cliquer("btn_Refresh")
         Assert.False(Ctl(Of RadioGroup)("RadioGroup1").Visible)
         Assert.Empty(Cliquer("btn_Initialiser"))
         Assert.False(Ctl(Of Control)("pan_UserMax").Visible)
+        Assert.Empty(Cliquer("btn_EcrireCle"))
+        Assert.Equal(0, LireModule(str_Cle, 0))
 
         Ctl(Of TextEdit)("txt_Resultat_SommeModule").Text = "16513"
         Assert.Equal({"Ecriture de la clé UNIKEY STD : La clé UNIKEY STD a été écrite avec le code [16513]."}, Cliquer("btn_EcrireCle"))
