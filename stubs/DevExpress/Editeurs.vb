@@ -39,6 +39,8 @@ Namespace XtraEditors
             End Get
             Set(ByVal value As String)
                 m_Texte.Text = value
+                ' Texte réécrit par le programme : le curseur va à la fin, la frappe suivante s'y ajoute
+                m_Texte.SelectionStart = m_Texte.TextLength
             End Set
         End Property
 
