@@ -109,7 +109,7 @@ Public Class UnikeyTests
     End Sub
 
     ' Une clé monoposte s'initialise sans choix d'application et garde toute la somme en module 0,
-    ' sans rien reprendre de la somme d'une clé lue avant elle
+    ' sans rien reprendre de la somme d'une clé lue avant elle : rien n'est écrit avant qu'un module soit coché
     <Fact>
     Public Sub Ecrire_UneCleMonoposte()
         Outils.Brancher(CLE_RESEAU, PWD_MULTIDOC, 1, "0 5, 1 1")
@@ -122,7 +122,9 @@ Public Class UnikeyTests
         Assert.Empty(Cliquer("btn_EcrireCle"))
         Assert.Equal(0, LireModule(str_Cle, 0))
 
-        Ctl(Of TextEdit)("txt_Resultat_SommeModule").Text = "16513"
+        For Each o_Item In Ctl(Of CheckedListBoxControl)("chk_lst_Modules").Items.Where(Function(o) {"Multidoc", "Optigest - Module de BASE", "Bimestim"}.Contains(o.Description))
+            o_Item.CheckState = CheckState.Checked
+        Next
         Assert.Equal({"Ecriture de la clé UNIKEY STD : La clé UNIKEY STD a été écrite avec le code [16513]."}, Cliquer("btn_EcrireCle"))
         Assert.Equal(16513, LireModule(str_Cle, 0))
         Assert.Equal("Multidoc,Optigest - Module de BASE,Bimestim", Coches())
