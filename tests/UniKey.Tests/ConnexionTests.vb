@@ -4,7 +4,7 @@ Imports DevExpress.XtraEditors
 Public Class ConnexionTests
 
     ' Le bon mot de passe ouvre frm_Principal avec le panneau Unikey ; un mauvais montre
-    ' "Mot de passe invalide" et n'ouvre rien
+    ' "Mot de passe invalide" et n'ouvre rien ; le programme ne tient pas le mot de passe en clair
     <Fact>
     Public Sub Connexion_OuvrePrincipalSeulementAvecLeBonMotDePasse()
         Outils.Brancher(CLE_MONOPOSTE)
@@ -27,6 +27,12 @@ Public Class ConnexionTests
                 Assert.True(bln_Panneau)
             End Using
         End Sub)
+
+        ' Le mot de passe ne se lit pas dans le programme : seule son empreinte y est
+        Dim obj_Latin1 = Text.Encoding.GetEncoding(28591)
+        Dim str_Programme = obj_Latin1.GetString(IO.File.ReadAllBytes(GetType(frm_Connexion).Assembly.Location))
+        Assert.DoesNotContain("verifao99", str_Programme)
+        Assert.DoesNotContain(obj_Latin1.GetString(Text.Encoding.Unicode.GetBytes("verifao99")), str_Programme)
     End Sub
 
 End Class

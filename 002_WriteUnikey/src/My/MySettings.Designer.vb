@@ -38,6 +38,26 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        
+        '''<summary>Sel du mot de passe d'accès (Base64)</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("9SJYf8mUF8Ogyj+0zdCcAw==")>  _
+        Public ReadOnly Property MotDePasse_Sel() As String
+            Get
+                Return CType(Me("MotDePasse_Sel"),String)
+            End Get
+        End Property
+        
+        '''<summary>Empreinte PBKDF2 (SHA-256, 10000 tours) du mot de passe d'accès en minuscules (Base64)</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("NcHuRGmA8isVm9bkrqtU3Tzju5RcVv5NJshSKy1La1E=")>  _
+        Public ReadOnly Property MotDePasse_Empreinte() As String
+            Get
+                Return CType(Me("MotDePasse_Empreinte"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
