@@ -22,13 +22,14 @@ Module Fonctions
 			' Without an explicit hive, the machine-wide key is used.
 			If (PlaceRegistre Is Nothing) Then PlaceRegistre = Registry.LocalMachine
 
-			Dim ObjLecture As RegistryKey = PlaceRegistre.OpenSubKey(strPathRegistre)
-			' A missing subkey returns the default silently, with no message.
-			If (ObjLecture Is Nothing) Then return strValeurDefaut
+			Using ObjLecture As RegistryKey = PlaceRegistre.OpenSubKey(strPathRegistre)
+				' A missing subkey returns the default silently, with no message.
+				If (ObjLecture Is Nothing) Then return strValeurDefaut
 
-			' The default also covers a missing value name. Non-string registry types come back as
-			' their own objects, not strings.
-			Return ObjLecture.GetValue(strClef, strValeurDefaut)
+				' The default also covers a missing value name. Non-string registry types come back as
+				' their own objects, not strings.
+				Return ObjLecture.GetValue(strClef, strValeurDefaut)
+			End Using
 
 		Catch ex As Exception
 			MessageErreur(ex.Message, TITLE_MSG, "Lire_Registre")
@@ -49,10 +50,10 @@ Module Fonctions
 			' Missing subkeys are created, including intermediate levels.
 			If (ObjEcriture Is Nothing) Then ObjEcriture = PlaceRegistre.CreateSubKey(strPathRegistre)
 
-			ObjEcriture.SetValue(strClef, strValeur)
-
-			'Libère les buffers
-			ObjEcriture = Nothing
+			'Libère les buffers, même si l'écriture échoue
+			Using ObjEcriture
+				ObjEcriture.SetValue(strClef, strValeur)
+			End Using
 
 		Catch ex As Exception
 			' The caller gets no signal that the write failed.
