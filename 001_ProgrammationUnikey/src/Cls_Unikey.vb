@@ -861,10 +861,8 @@ Public Class cls_Unikey
         End Try
     End Function
     Private Function Ecrire_Tag_MiseAJOur(ByVal int_Num_Tag_MAJ As UInteger) As Boolean
-        Dim result As tErrorCode, result_ks As UInteger, s As UShort
+        Dim result As tErrorCode, result_ks As UInteger
         Try
-            s = 0
-
             result_ks = UniKey_Write_UpdateTag(Handle, int_Num_Tag_MAJ)
             result = CType(result_ks, tErrorCode)
             If result = tErrorCode.SUCCESS Then
