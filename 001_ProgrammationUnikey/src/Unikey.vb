@@ -387,7 +387,7 @@ Public Class Unikey
 
                 Case cls_Unikey.tTypeCle.Reseau
                     Select Case m_o_UNIKEY.TypeApplication
-                        Case tApplication.Multidoc
+                        Case tApplication.MultiDoc
                             '**
                             '* Si le clé sélectionnée Multidoc
                             '*
