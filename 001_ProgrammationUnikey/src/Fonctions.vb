@@ -2,7 +2,7 @@ Imports ECIApp.SQL
 
 
 
-Module [Module]
+Module Fonctions
 
     ''' <summary>
     ''' Caption reads "Fenetre [Titre]"; the icon defaults to Error.
